@@ -339,6 +339,8 @@ Public Class Form1
     End Sub
 
     Private Sub BT_WordClose_Click(sender As Object, e As EventArgs) Handles BT_WordClose.Click
+        ' Cancel leaves the document open, so Finally must not release it then.
+        Dim canceled As Boolean = False
         Try
             If wdDoc IsNot Nothing Then
                 ' Wordが開いている場合
@@ -352,6 +354,7 @@ Public Class Form1
                         wdDoc.Close(False)
                         wdApp.Quit()
                     Case Windows.Forms.DialogResult.Cancel
+                        canceled = True
                         Exit Sub
                 End Select
                 ' COMオブジェクトの解放
@@ -370,12 +373,12 @@ Public Class Form1
             MessageBox.Show(ex.Message)
         Finally
             ' すべてのオブジェクトが確実に解放されるようにする
-            If wdDoc IsNot Nothing Then
+            If wdDoc IsNot Nothing AndAlso Not canceled Then
                 wdDoc.Close(False)
                 System.Runtime.InteropServices.Marshal.ReleaseComObject(wdDoc)
                 wdDoc = Nothing
             End If
-            If wdApp IsNot Nothing Then
+            If wdApp IsNot Nothing AndAlso Not canceled Then
                 wdApp.Quit()
                 System.Runtime.InteropServices.Marshal.ReleaseComObject(wdApp)
                 wdApp = Nothing
