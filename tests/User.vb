@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ''' <summary>
 ''' Starts the main window and plays its user: a timer on the test's thread answers each modal
 ''' dialog the program opens, typing FileName into the file dialog and pressing Answer in a message
