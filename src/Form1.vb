@@ -334,6 +334,11 @@ Public Class Form1
 
             Catch ex As Exception
                 MessageBox.Show(ex.Message)
+                ' The file did not open, so the Word started for it is quit again.
+                If wdDoc Is Nothing AndAlso wdApp IsNot Nothing Then
+                    wdApp.Quit()
+                    wdApp = Nothing
+                End If
             End Try
         End If
     End Sub
@@ -436,7 +441,8 @@ Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' The read writes slot 0 of these arrays, so each search starts from one empty slot.
+    ''' The read writes slot 0 of these arrays and the two text boxes, so each search starts from
+    ''' one empty slot and empty boxes.
     ''' </summary>
     Private Sub BT_Word_Character_IVSSearch_Click(sender As Object, e As EventArgs) Handles BT_WordIVSSearch.Click
         Try
@@ -446,6 +452,8 @@ Public Class Form1
             ReDim arrayMJNumber(0)
             ReDim arrayStart(0)
             ReDim arrayEnd(0)
+            TB_MJUnicode.Text = ""
+            TB_BaseUnicode.Text = ""
             Word_SelectionStart_Unicode()
             '
             LB_CharUnicode.Text = MJUnicodeToCharUnicode(TB_MJUnicode.Text)
@@ -599,6 +607,9 @@ Public Class Form1
                 End If
                 If CharUnicodeMJ = "00000_00000" Then
                     MessageBox.Show("IVSが重なっているため修正が必要です。", "Word文書の修正")
+                    ' Nothing is selected, so the cursor is put back where it was.
+                    arrayStart(count) = intStartPoint
+                    arrayEnd(count) = intStartPoint
                 Else
                     Dim CharX As String = UCSToString6(CharUnicodeMJ)
                     Dim GJX As String = UnicodeToMJNumber(CharUnicodeMJ)
@@ -953,6 +964,13 @@ Public Class Form1
         Try
 
             FlowLayoutPanelA.Controls.Clear()
+            ' Clear only removes the last search's labels, so they and their fonts are disposed.
+            If LA IsNot Nothing Then
+                For Each OldLabel As Label In LA
+                    OldLabel.Font.Dispose()
+                    OldLabel.Dispose()
+                Next
+            End If
             ReDim LA(intSearchCount * 2 - 1)
             SuspendLayout()
 
