@@ -148,7 +148,6 @@ Public Class Form1
             ReDim arrayMJGJ(arrayXX.Length - 1)
             ReDim arrayBushuKakuYomi(arrayXX.Length - 1)
 
-            Dim intP As Integer = 0
             For I As Integer = 0 To arrayXX.Length - 1
                 ' Each record needs at least 13 fields (up to index 12). A shorter record throws,
                 ' the message is shown, and the rest of this table is not loaded.
@@ -179,7 +178,6 @@ Public Class Form1
                 arrayBushuKakuYomi(index) = New BushuKakuYomi(arrayData(0), arrayData(1), arrayData(2), arrayData(3), arrayBushuX, "_" & arrayData(11) & "_", "_" & arrayYomiX & "_", intArrayKakuX)
                 '
 
-                intP += 1
                 index += 1
             Next
 
@@ -196,7 +194,6 @@ Public Class Form1
             '
             ReDim Preserve arrayMJGJ(UBound(arrayMJGJ) + arrayXX.Length)
             ReDim Preserve arrayBushuKakuYomi(UBound(arrayBushuKakuYomi) + arrayXX.Length)
-            Dim intP As Integer = 0
             For I As Integer = 0 To arrayXX.Length - 1
                 Dim arrayData = arrayXX(I).Split(","c)
                 '   arrayMJGJ--->
@@ -218,7 +215,6 @@ Public Class Form1
                 End If
                 arrayBushuKakuYomi(index) = New BushuKakuYomi(arrayData(0), arrayData(1), arrayData(2), arrayData(3), arrayBushuX, "_" & arrayData(11) & "_", "_" & arrayYomiX & "_", intArrayKakuX)
                 '
-                intP += 1
                 index += 1
             Next
 
@@ -235,7 +231,6 @@ Public Class Form1
             '
             ReDim Preserve arrayMJGJ(UBound(arrayMJGJ) + arrayXX.Length)
             ReDim Preserve arrayBushuKakuYomi(UBound(arrayBushuKakuYomi) + arrayXX.Length)
-            Dim intP As Integer = 0
             For I As Integer = 0 To arrayXX.Length - 1
                 Dim arrayData = arrayXX(I).Split(","c)
                 '   arrayMJGJ--->
@@ -257,7 +252,6 @@ Public Class Form1
                 End If
                 arrayBushuKakuYomi(index) = New BushuKakuYomi(arrayData(0), arrayData(1), arrayData(2), arrayData(3), arrayBushuX, "_" & arrayData(11) & "_", "_" & arrayYomiX & "_", intArrayKakuX)
                 '
-                intP += 1
                 index += 1
             Next
 
@@ -274,7 +268,6 @@ Public Class Form1
             '
             ReDim Preserve arrayMJGJ(UBound(arrayMJGJ) + arrayXX.Length)
             ReDim Preserve arrayBushuKakuYomi(UBound(arrayBushuKakuYomi) + arrayXX.Length)
-            Dim intP As Integer = 0
             For I As Integer = 0 To arrayXX.Length - 1
                 Dim arrayData = arrayXX(I).Split(","c)
                 '   arrayMJGJ--->
@@ -296,7 +289,6 @@ Public Class Form1
                 End If
                 arrayBushuKakuYomi(index) = New BushuKakuYomi(arrayData(0), arrayData(1), arrayData(2), arrayData(3), arrayBushuX, "_" & arrayData(11) & "_", "_" & arrayYomiX & "_", intArrayKakuX)
                 '
-                intP += 1
                 index += 1
             Next
         Catch ex As Exception
@@ -692,10 +684,9 @@ Public Class Form1
             Dim S2 As String = strU.Substring(4, 4)
             Dim U1 As Integer = Convert.ToInt32(S1, 16)
             Dim U2 As Integer = Convert.ToInt32(S2, 16)
-            ' 55295 + 1 is 0xD800 and 56320 is 0xDC00. E.g. "D842DF9F" gives 65536 + 1024 × 0x42 +
+            ' 55296 is 0xD800 and 56320 is 0xDC00. E.g. "D842DF9F" gives 65536 + 1024 × 0x42 +
             ' 0x39F = 0x20B9F, returned as "20B9F". "DB40DD00" gives "E0100".
-            Dim StraUCS As String = Hex(65536 + 1024 * (U1 - 55295 - 1) + (U2 - 56320))
-            Return StraUCS
+            Return Hex(65536 + 1024 * (U1 - 55296) + (U2 - 56320))
         Catch ex As Exception
             Return ""
         End Try
@@ -747,8 +738,6 @@ Public Class Form1
                     ' emitted as 42 D8 9F DF.
                     Dim ecVal As Integer = Convert.ToInt32(Math.Floor((intUDec - acVal) / bcVal))
                     Dim ccVal As Integer = Convert.ToInt32((intUDec - acVal) Mod bcVal)
-                    Dim esStr As String = Convert.ToString(ecVal + 55296, 16).ToUpper()
-                    Dim csStr As String = Convert.ToString(ccVal + 56320, 16).ToUpper()
                     Dim e1 As Integer = (ecVal + 55296) \ 256
                     Dim e2 As Integer = (ecVal + 55296) Mod 256
                     Dim c1 As Integer = (ccVal + 56320) \ 256
@@ -759,8 +748,6 @@ Public Class Form1
                     Dim bcVal As Integer = Convert.ToInt32(1024)
                     Dim ecVal As Integer = Convert.ToInt32(Math.Floor((intUDec - acVal) / bcVal))
                     Dim ccVal As Integer = Convert.ToInt32((intUDec - acVal) Mod bcVal)
-                    Dim esStr As String = Convert.ToString(ecVal + 55296, 16).ToUpper()
-                    Dim csStr As String = Convert.ToString(ccVal + 56320, 16).ToUpper()
 
                     Dim e1 As Integer = (ecVal + 55296) \ 256
                     Dim e2 As Integer = (ecVal + 55296) Mod 256
@@ -770,8 +757,7 @@ Public Class Form1
             End Select
             Return strByteUData
         Catch ex As Exception
-            Dim byte_X As Byte() = Nothing
-            Return byte_X
+            Return Nothing
         End Try
     End Function
 
@@ -781,14 +767,13 @@ Public Class Form1
     ''' </summary>
     Private Function UnicodeToMJNumber(ByVal Unicode As String) As String
         Try
-            Dim ucode As String = Unicode
-            Dim intMJ As Integer = ucode.IndexOf("_")
+            Dim intMJ As Integer = Unicode.IndexOf("_")
 
             Dim MJX As String = ""
             If intMJ > 0 Then
-                MJX = IVSToMJGJNumberSearch(ucode)      'MJGJNumberSearch
+                MJX = IVSToMJGJNumberSearch(Unicode)      'MJGJNumberSearch
             Else
-                MJX = UCSToMJGJNumberSearch("U+" & ucode)   'MJGJNumberSearch
+                MJX = UCSToMJGJNumberSearch("U+" & Unicode)   'MJGJNumberSearch
             End If
             Return MJX
         Catch ex As Exception
@@ -836,9 +821,8 @@ Public Class Form1
 
     Private Function MJUnicodeToCharUnicode(ByVal strMJUnicode As String) As String
         Try
-            Dim I As String = "_"
             Dim CharUnicode As String = ""
-            If strMJUnicode.Contains(I) Then
+            If strMJUnicode.Contains("_") Then
                 Dim intUn As Integer = strMJUnicode.IndexOf("_")
                 Dim MjCode As String = strMJUnicode.Substring(0, intUn)
                 Dim MjVS As String = strMJUnicode.Substring(intUn + 1)
@@ -987,13 +971,11 @@ Public Class Form1
                     ' Highlight the variant whose MJ number equals the one found for the character
                     ' read from Word. MJGJNumber must be set before this runs.
                     If mjMJ(intJ) = MJGJNumber Then
-                        Dim color2 = Color.Yellow
-                        LA(I) = New Label With {.Name = "Label" & I.ToString, .Text = mjChar(intJ), .Font = New Font("DWPI明朝", 48, FontStyle.Regular), .Size = New Size(100, 88), .Margin = New Padding(0, 0, 0, 0), .BorderStyle = BorderStyle.FixedSingle, .TextAlign = ContentAlignment.MiddleCenter, .ForeColor = Color.Blue, .BackColor = color2, .ContextMenuStrip = ContextMenuStripS}
+                        LA(I) = New Label With {.Name = "Label" & I.ToString, .Text = mjChar(intJ), .Font = New Font("DWPI明朝", 48, FontStyle.Regular), .Size = New Size(100, 88), .Margin = New Padding(0, 0, 0, 0), .BorderStyle = BorderStyle.FixedSingle, .TextAlign = ContentAlignment.MiddleCenter, .ForeColor = Color.Blue, .BackColor = Color.Yellow, .ContextMenuStrip = ContextMenuStripS}
                         ' LA_L remembers the highlighted glyph so LA_Click can restore its colour.
                         LA_L = LA(I)
                     Else
-                        Dim color2 = FlowLayoutPanelA.BackColor
-                        LA(I) = New Label With {.Name = "Label" & I.ToString, .Text = mjChar(intJ), .Font = New Font("DWPI明朝", 48, FontStyle.Regular), .Size = New Size(100, 88), .Margin = New Padding(0, 0, 0, 0), .BorderStyle = BorderStyle.FixedSingle, .TextAlign = ContentAlignment.MiddleCenter, .ForeColor = Color.Blue, .BackColor = color2, .ContextMenuStrip = ContextMenuStripS}
+                        LA(I) = New Label With {.Name = "Label" & I.ToString, .Text = mjChar(intJ), .Font = New Font("DWPI明朝", 48, FontStyle.Regular), .Size = New Size(100, 88), .Margin = New Padding(0, 0, 0, 0), .BorderStyle = BorderStyle.FixedSingle, .TextAlign = ContentAlignment.MiddleCenter, .ForeColor = Color.Blue, .BackColor = FlowLayoutPanelA.BackColor, .ContextMenuStrip = ContextMenuStripS}
                     End If
                     ' Only glyph labels get handlers, so the click handlers always see an even
                     ' index.
