@@ -310,7 +310,7 @@ Public Class Form1
                 ' Word must be visible for the user to place the cursor.
                 wdApp.Visible = True
 
-                wdDoc = wdApp.Documents.Open(Convert.ToString(ofd.FileName))
+                wdDoc = wdApp.Documents.Open(ofd.FileName)
 
                 BT_WordIVSSearch.BackColor = Color.FromArgb(200, 255, 255, 128)
                 ' Open stays disabled until Close, so only one Word instance is held at a time.
@@ -350,7 +350,7 @@ Public Class Form1
                     Case DialogResult.No
                         wdDoc.Close(False)
                         wdApp.Quit()
-                    Case Windows.Forms.DialogResult.Cancel
+                    Case DialogResult.Cancel
                         canceled = True
                         Exit Sub
                 End Select
@@ -545,7 +545,7 @@ Public Class Form1
 
                                 CharUnicodeBase = SPair2Unicode(Unicode31)
                                 CharUnicodeIVS = SPair2Unicode(Unicode10)
-                                CharFullUnicode = ("U+" & CharUnicodeBase & "" & " " & "U+" & CharUnicodeIVS)
+                                CharFullUnicode = ("U+" & CharUnicodeBase & " " & "U+" & CharUnicodeIVS)
                                 CharUnicodeMJ = CharUnicodeBase & "_" & CharUnicodeIVS
                                 intWordLen = 4
                             End If
@@ -553,7 +553,7 @@ Public Class Form1
                             ' A BMP base plus a selector takes three positions.
                             CharUnicodeBase = Unicode3
                             CharUnicodeIVS = SPair2Unicode(Unicode10)
-                            CharFullUnicode = ("U+" & CharUnicodeBase & "" & " " & "U+" & CharUnicodeIVS)
+                            CharFullUnicode = ("U+" & CharUnicodeBase & " " & "U+" & CharUnicodeIVS)
                             CharUnicodeMJ = CharUnicodeBase & "_" & CharUnicodeIVS
                             intWordLen = 3
                         End If
@@ -579,14 +579,14 @@ Public Class Form1
                         Dim Unicode30 As String = Text2ByteCode(UnicodeByte30, enc)
                         CharUnicodeBase = SPair2Unicode(Unicode30)
                         CharUnicodeIVS = Unicode1
-                        CharFullUnicode = ("U+" & CharUnicodeBase & "" & " " & "U+" & CharUnicodeIVS)
+                        CharFullUnicode = ("U+" & CharUnicodeBase & " " & "U+" & CharUnicodeIVS)
                         CharUnicodeMJ = CharUnicodeBase & "_" & CharUnicodeIVS
                         intWordLen = 3
                     Else
                         CharUnicodeBase = Unicode21
                         CharUnicodeIVS = Unicode1
                         'Unicodeget
-                        CharFullUnicode = ("U+" & CharUnicodeBase & "" & " " & "U+" & CharUnicodeIVS)
+                        CharFullUnicode = ("U+" & CharUnicodeBase & " " & "U+" & CharUnicodeIVS)
                         CharUnicodeMJ = CharUnicodeBase & "_" & CharUnicodeIVS
                         intWordLen = 2
                     End If
@@ -607,7 +607,7 @@ Public Class Form1
                     Dim GJX As String = UnicodeToMJNumber(CharUnicodeMJ)
                     ' Kana-mark sequences show "????????" in the list in place of a looked-up
                     ' number. TB_MJNumber still gets its own lookup.
-                    If CharUnicodeMJ.Contains("_3099") = True Or CharUnicodeMJ.Contains("_309A") = True Then
+                    If CharUnicodeMJ.Contains("_3099") Or CharUnicodeMJ.Contains("_309A") Then
                         GJX = "????????"
                     End If
                     Dim CharI As Integer = CharUnicodeMJ.Length
@@ -701,7 +701,7 @@ Public Class Form1
             Dim enc As System.Text.Encoding = System.Text.Encoding.Unicode
             Dim s As String = ""
             Dim strTeBytes As Byte()
-            Dim arrayUCS As String() = teUCS.Split(Convert.ToChar("_"))
+            Dim arrayUCS As String() = teUCS.Split("_"c)
             For I As Integer = 0 To arrayUCS.Length - 1      ' Unicodeオフセット用の1ループ
                 strTeBytes = UnicodeByteData(arrayUCS(I))
                 s = s & enc.GetString(strTeBytes)
@@ -732,22 +732,22 @@ Public Class Form1
                     ' Low byte first, e.g. "5730" gives {&H30, &H57}.
                     strByteUData = {Convert.ToByte(intUCode), Convert.ToByte(intUPage)}
                 Case 5              '5桁Unicode
-                    Dim acVal As Integer = Convert.ToInt32(65536)
-                    Dim bcVal As Integer = Convert.ToInt32(1024)
+                    Dim acVal As Integer = 65536
+                    Dim bcVal As Integer = 1024
                     ' E.g. 0x20B9F gives ecVal 66 and ccVal 927, so the units are D842 and DF9F,
                     ' emitted as 42 D8 9F DF.
                     Dim ecVal As Integer = Convert.ToInt32(Math.Floor((intUDec - acVal) / bcVal))
-                    Dim ccVal As Integer = Convert.ToInt32((intUDec - acVal) Mod bcVal)
+                    Dim ccVal As Integer = (intUDec - acVal) Mod bcVal
                     Dim e1 As Integer = (ecVal + 55296) \ 256
                     Dim e2 As Integer = (ecVal + 55296) Mod 256
                     Dim c1 As Integer = (ccVal + 56320) \ 256
                     Dim c2 As Integer = (ccVal + 56320) Mod 256
                     strByteUData = {Convert.ToByte(e2), Convert.ToByte(e1), Convert.ToByte(c2), Convert.ToByte(c1)}
                 Case 6
-                    Dim acVal As Integer = Convert.ToInt32(65536)
-                    Dim bcVal As Integer = Convert.ToInt32(1024)
+                    Dim acVal As Integer = 65536
+                    Dim bcVal As Integer = 1024
                     Dim ecVal As Integer = Convert.ToInt32(Math.Floor((intUDec - acVal) / bcVal))
-                    Dim ccVal As Integer = Convert.ToInt32((intUDec - acVal) Mod bcVal)
+                    Dim ccVal As Integer = (intUDec - acVal) Mod bcVal
 
                     Dim e1 As Integer = (ecVal + 55296) \ 256
                     Dim e2 As Integer = (ecVal + 55296) Mod 256
@@ -903,7 +903,7 @@ Public Class Form1
                     Dim enc As System.Text.Encoding = System.Text.Encoding.Unicode
                     Dim strTeBytes As Byte()
                     Dim s As String = ""
-                    Dim arrayUCS As String() = mjIVS(intN).Split(Convert.ToChar("_"))
+                    Dim arrayUCS As String() = mjIVS(intN).Split("_"c)
                     For I As Integer = 0 To arrayUCS.Length - 1      ' Unicodeオフセット用の1ループ
                         strTeBytes = UnicodeByteData(arrayUCS(I))
                         s = s & enc.GetString(strTeBytes)
@@ -926,7 +926,7 @@ Public Class Form1
         Try
             Dim enc As System.Text.Encoding = System.Text.Encoding.Unicode
             Dim strTeBytes As Byte()
-            Dim array As String() = strUCS.Split(Convert.ToChar(" "))
+            Dim array As String() = strUCS.Split(" "c)
             Dim s As String = ""
             ' ヒットした文字の数でループ
             For I As Integer = 0 To array.Length - 1
