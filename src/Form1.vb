@@ -962,11 +962,7 @@ Public Class Form1
             Dim intJ As Integer = 0
             Dim IntM As Integer = 0
             For I As Integer = 0 To intSearchCount * 2 - 1
-                If I = 0 Then
-                    intL = 0
-                Else
-                    intL = I Mod 2
-                End If
+                intL = I Mod 2
                 If intL = 0 Then
                     ' Highlight the variant whose MJ number equals the one found for the character
                     ' read from Word. MJGJNumber must be set before this runs.
@@ -1011,11 +1007,7 @@ Public Class Form1
                 LA_L = LA_T
             End If
 
-            If intNumberX = 0 Then
-                intNumberX = 0
-            Else
-                intNumberX = intNumberX \ 2     ' Integer division
-            End If
+            intNumberX = intNumberX \ 2     ' Integer division
             TB_CharacterInfo_A1.Text = strNumber & vbCrLf & intNumberX.ToString & vbCrLf & mjChar(intNumberX) & vbCrLf & mjID(intNumberX) & vbCrLf & mjUnicode(intNumberX) & vbCrLf & mjMJ(intNumberX) & vbCrLf & mjUCS(intNumberX) & vbCrLf & mjIVS(intNumberX)
             TB_CharacterInfo_A2.Text = strNumber & vbCrLf & intNumberX.ToString & vbCrLf & mjKoseki(intNumberX) & vbCrLf & mjJuuki(intNumberX)
         Catch ex As Exception
@@ -1027,11 +1019,7 @@ Public Class Form1
         Try
             Dim LAX As String = CType(sender, Label).Name()
             Dim intLAX As Integer = Convert.ToInt32(LAX.Substring(5))
-            If intLAX = 0 Then
-                intLAX = 0
-            Else
-                intLAX = intLAX \ 2           ' Integer division
-            End If
+            intLAX = intLAX \ 2           ' Integer division
             TB_CharacterInfo_A1.Text = LAX & vbCrLf & intLAX.ToString & vbCrLf & mjChar(intLAX) & vbCrLf & mjID(intLAX) & vbCrLf & mjUnicode(intLAX) & vbCrLf & mjMJ(intLAX) & vbCrLf & mjUCS(intLAX) & vbCrLf & mjIVS(intLAX)
             TB_CharacterInfo_A2.Text = LAX & vbCrLf & intLAX.ToString & vbCrLf & mjKoseki(intLAX) & vbCrLf & mjJuuki(intLAX)
             wdApp.Activate()
