@@ -54,7 +54,7 @@ Public Class Form1
 
     ''' <summary>
     ''' One table entry. dicUnicode joins the UCS field, "_:U+" and the IVS field, and is what
-    ''' UnicodeIVSSearch5 matches against.
+    ''' UnicodeIVSSearch matches against.
     ''' </summary>
     Private Class MJGJ
         Public dicID As String
@@ -142,16 +142,16 @@ Public Class Form1
             ' Records are split on "/" and fields on ",". CR is dropped so it does not stay inside
             ' field text; LF is kept.
             text = text.Replace(vbCr, "")
-            Dim arrayXX = text.Split("/"c)
+            Dim arrayRecords = text.Split("/"c)
             ' The first table sizes both arrays. The other loaders grow them by their own record
             ' count.
-            ReDim arrayMJGJ(arrayXX.Length - 1)
-            ReDim arrayBushuKakuYomi(arrayXX.Length - 1)
+            ReDim arrayMJGJ(arrayRecords.Length - 1)
+            ReDim arrayBushuKakuYomi(arrayRecords.Length - 1)
 
-            For I As Integer = 0 To arrayXX.Length - 1
+            For I As Integer = 0 To arrayRecords.Length - 1
                 ' Each record needs at least 13 fields (up to index 12). A shorter record throws,
                 ' the message is shown, and the rest of this table is not loaded.
-                Dim arrayData = arrayXX(I).Split(","c)
+                Dim arrayData = arrayRecords(I).Split(","c)
                 '   arrayMJGJ--->
                 '      id, dicMJ, dicUnicode, dicUCS, dicIVS, dicKoseki, dicJuuki
                 '5700-0144, -000772-, 0x424e_E0100, 424e, E0100, 5700-0144, none,
@@ -161,21 +161,21 @@ Public Class Form1
                 arrayMJGJ(index) = New MJGJ(arrayData(0), arrayData(1), arrayData(2) & "_:U+" & arrayData(3), arrayData(2), arrayData(3), arrayData(4), arrayData(5))
 
                 'Bushu拡張
-                Dim arrayBushuX As String = "_" & arrayData(7) & "_" & arrayData(8) & "_" & arrayData(9) & "_" & arrayData(10) & "_"
+                Dim strBushu As String = "_" & arrayData(7) & "_" & arrayData(8) & "_" & arrayData(9) & "_" & arrayData(10) & "_"
                 ' Readings separated by "・" become "_"-separated.
-                Dim arrayYomiX As String = arrayData(12).Replace("・", "_")
-                Dim intArrayKakuX As Integer = 0
+                Dim strYomi As String = arrayData(12).Replace("・", "_")
+                Dim intKaku As Integer = 0
                 ' An empty stroke count is stored as "_0_" and 0.
                 If arrayData(11) = "" Then
                     arrayData(11) = "0"
-                    intArrayKakuX = 0
+                    intKaku = 0
                 Else
                     ' Implicit conversion. Non-numeric text throws.
-                    intArrayKakuX = arrayData(11)
+                    intKaku = arrayData(11)
                 End If
                 ' Every value is wrapped in underscores, so a Contains("_5_") test matches whole
                 ' tokens only: "_15_" does not contain "_5_".
-                arrayBushuKakuYomi(index) = New BushuKakuYomi(arrayData(0), arrayData(1), arrayData(2), arrayData(3), arrayBushuX, "_" & arrayData(11) & "_", "_" & arrayYomiX & "_", intArrayKakuX)
+                arrayBushuKakuYomi(index) = New BushuKakuYomi(arrayData(0), arrayData(1), arrayData(2), arrayData(3), strBushu, "_" & arrayData(11) & "_", "_" & strYomi & "_", intKaku)
                 '
 
                 index += 1
@@ -190,12 +190,12 @@ Public Class Form1
         Try
             Dim text As String = MJIH_N.TextData
             text = text.Replace(vbCr, "")
-            Dim arrayXX = text.Split("/"c)
+            Dim arrayRecords = text.Split("/"c)
             '
-            ReDim Preserve arrayMJGJ(UBound(arrayMJGJ) + arrayXX.Length)
-            ReDim Preserve arrayBushuKakuYomi(UBound(arrayBushuKakuYomi) + arrayXX.Length)
-            For I As Integer = 0 To arrayXX.Length - 1
-                Dim arrayData = arrayXX(I).Split(","c)
+            ReDim Preserve arrayMJGJ(UBound(arrayMJGJ) + arrayRecords.Length)
+            ReDim Preserve arrayBushuKakuYomi(UBound(arrayBushuKakuYomi) + arrayRecords.Length)
+            For I As Integer = 0 To arrayRecords.Length - 1
+                Dim arrayData = arrayRecords(I).Split(","c)
                 '   arrayMJGJ--->
                 '      id, dicMJ, dicUnicode, dicUCS, dicIVS, dicKoseki, dicJuuki
                 '5700-0144, -000772-, 0x424e_E0100, 424e, E0100, 5700-0144, none,
@@ -204,16 +204,16 @@ Public Class Form1
                 '     MJ, Uni, IVS-, HEX, PP_, KK_, BBB_, SS_KK_, SS_KK_SS_KK, BBB_YY, BBB・YY
                 arrayMJGJ(index) = New MJGJ(arrayData(0), arrayData(1), arrayData(2) & "_:U+" & arrayData(3), arrayData(2), arrayData(3), arrayData(4), arrayData(5))
                 'Bushu拡張
-                Dim arrayBushuX As String = "_" & arrayData(7) & "_" & arrayData(8) & "_" & arrayData(9) & "_" & arrayData(10) & "_"
-                Dim arrayYomiX As String = arrayData(12).Replace("・", "_")
-                Dim intArrayKakuX As Integer = 0
+                Dim strBushu As String = "_" & arrayData(7) & "_" & arrayData(8) & "_" & arrayData(9) & "_" & arrayData(10) & "_"
+                Dim strYomi As String = arrayData(12).Replace("・", "_")
+                Dim intKaku As Integer = 0
                 If arrayData(11) = "" Then
                     arrayData(11) = "0"
-                    intArrayKakuX = 0
+                    intKaku = 0
                 Else
-                    intArrayKakuX = arrayData(11)
+                    intKaku = arrayData(11)
                 End If
-                arrayBushuKakuYomi(index) = New BushuKakuYomi(arrayData(0), arrayData(1), arrayData(2), arrayData(3), arrayBushuX, "_" & arrayData(11) & "_", "_" & arrayYomiX & "_", intArrayKakuX)
+                arrayBushuKakuYomi(index) = New BushuKakuYomi(arrayData(0), arrayData(1), arrayData(2), arrayData(3), strBushu, "_" & arrayData(11) & "_", "_" & strYomi & "_", intKaku)
                 '
                 index += 1
             Next
@@ -227,12 +227,12 @@ Public Class Form1
         Try
             Dim text As String = DAKUTEN_N.TextData
             text = text.Replace(vbCr, "")
-            Dim arrayXX = text.Split("/"c)
+            Dim arrayRecords = text.Split("/"c)
             '
-            ReDim Preserve arrayMJGJ(UBound(arrayMJGJ) + arrayXX.Length)
-            ReDim Preserve arrayBushuKakuYomi(UBound(arrayBushuKakuYomi) + arrayXX.Length)
-            For I As Integer = 0 To arrayXX.Length - 1
-                Dim arrayData = arrayXX(I).Split(","c)
+            ReDim Preserve arrayMJGJ(UBound(arrayMJGJ) + arrayRecords.Length)
+            ReDim Preserve arrayBushuKakuYomi(UBound(arrayBushuKakuYomi) + arrayRecords.Length)
+            For I As Integer = 0 To arrayRecords.Length - 1
+                Dim arrayData = arrayRecords(I).Split(","c)
                 '   arrayMJGJ--->
                 '      id, dicMJ, dicUnicode, dicUCS, dicIVS, dicKoseki, dicJuuki
                 '5700-0144, -000772-, 0x424e_E0100, 424e, E0100, 5700-0144, none,
@@ -241,16 +241,16 @@ Public Class Form1
                 '     MJ, Uni, IVS-, HEX, PP_, KK_, BBB_, SS_KK_, SS_KK_SS_KK, BBB_YY, BBB・YY
                 arrayMJGJ(index) = New MJGJ(arrayData(0), arrayData(1), arrayData(2) & "_:U+" & arrayData(3), arrayData(2), arrayData(3), arrayData(4), arrayData(5))
                 'Bushu拡張
-                Dim arrayBushuX As String = "_" & arrayData(7) & "_" & arrayData(8) & "_" & arrayData(9) & "_" & arrayData(10) & "_"
-                Dim arrayYomiX As String = arrayData(12).Replace("・", "_")
-                Dim intArrayKakuX As Integer = 0
+                Dim strBushu As String = "_" & arrayData(7) & "_" & arrayData(8) & "_" & arrayData(9) & "_" & arrayData(10) & "_"
+                Dim strYomi As String = arrayData(12).Replace("・", "_")
+                Dim intKaku As Integer = 0
                 If arrayData(11) = "" Then
                     arrayData(11) = "0"
-                    intArrayKakuX = 0
+                    intKaku = 0
                 Else
-                    intArrayKakuX = arrayData(11)
+                    intKaku = arrayData(11)
                 End If
-                arrayBushuKakuYomi(index) = New BushuKakuYomi(arrayData(0), arrayData(1), arrayData(2), arrayData(3), arrayBushuX, "_" & arrayData(11) & "_", "_" & arrayYomiX & "_", intArrayKakuX)
+                arrayBushuKakuYomi(index) = New BushuKakuYomi(arrayData(0), arrayData(1), arrayData(2), arrayData(3), strBushu, "_" & arrayData(11) & "_", "_" & strYomi & "_", intKaku)
                 '
                 index += 1
             Next
@@ -264,12 +264,12 @@ Public Class Form1
         Try
             Dim text As String = DWPI_N.TextData
             text = text.Replace(vbCr, "")
-            Dim arrayXX = text.Split("/"c)
+            Dim arrayRecords = text.Split("/"c)
             '
-            ReDim Preserve arrayMJGJ(UBound(arrayMJGJ) + arrayXX.Length)
-            ReDim Preserve arrayBushuKakuYomi(UBound(arrayBushuKakuYomi) + arrayXX.Length)
-            For I As Integer = 0 To arrayXX.Length - 1
-                Dim arrayData = arrayXX(I).Split(","c)
+            ReDim Preserve arrayMJGJ(UBound(arrayMJGJ) + arrayRecords.Length)
+            ReDim Preserve arrayBushuKakuYomi(UBound(arrayBushuKakuYomi) + arrayRecords.Length)
+            For I As Integer = 0 To arrayRecords.Length - 1
+                Dim arrayData = arrayRecords(I).Split(","c)
                 '   arrayMJGJ--->
                 '      id, dicMJ, dicUnicode, dicUCS, dicIVS, dicKoseki, dicJuuki
                 '5700-0144, -000772-, 0x424e_E0100, 424e, E0100, 5700-0144, none,
@@ -278,16 +278,16 @@ Public Class Form1
                 '     MJ, Uni, IVS-, HEX, PP_, KK_, BBB_, SS_KK_, SS_KK_SS_KK, BBB_YY, BBB・YY
                 arrayMJGJ(index) = New MJGJ(arrayData(0), arrayData(1), arrayData(2) & "_:U+" & arrayData(3), arrayData(2), arrayData(3), arrayData(4), arrayData(5))
                 'Bushu拡張
-                Dim arrayBushuX As String = "_" & arrayData(7) & "_" & arrayData(8) & "_" & arrayData(9) & "_" & arrayData(10) & "_"
-                Dim arrayYomiX As String = arrayData(12).Replace("・", "_")
-                Dim intArrayKakuX As Integer = 0
+                Dim strBushu As String = "_" & arrayData(7) & "_" & arrayData(8) & "_" & arrayData(9) & "_" & arrayData(10) & "_"
+                Dim strYomi As String = arrayData(12).Replace("・", "_")
+                Dim intKaku As Integer = 0
                 If arrayData(11) = "" Then
                     arrayData(11) = "0"
-                    intArrayKakuX = 0
+                    intKaku = 0
                 Else
-                    intArrayKakuX = arrayData(11)
+                    intKaku = arrayData(11)
                 End If
-                arrayBushuKakuYomi(index) = New BushuKakuYomi(arrayData(0), arrayData(1), arrayData(2), arrayData(3), arrayBushuX, "_" & arrayData(11) & "_", "_" & arrayYomiX & "_", intArrayKakuX)
+                arrayBushuKakuYomi(index) = New BushuKakuYomi(arrayData(0), arrayData(1), arrayData(2), arrayData(3), strBushu, "_" & arrayData(11) & "_", "_" & strYomi & "_", intKaku)
                 '
                 index += 1
             Next
@@ -461,11 +461,11 @@ Public Class Form1
             ' Empty when nothing was read from Word.
             If UnicodeBase <> "" Then
                 'ＩＶＳ検索  
-                UnicodeIVSSearch5(UnicodeBase)
+                UnicodeIVSSearch(UnicodeBase)
             End If
 
             'Labelのコントロール追加
-            IVS_LabelListCreate_5()
+            IVS_LabelListCreate()
             ' Return focus to Word so the user can move the cursor and search again.
             wdApp.Activate()
 
@@ -603,7 +603,7 @@ Public Class Form1
                     arrayStart(count) = intStartPoint
                     arrayEnd(count) = intStartPoint
                 Else
-                    Dim CharX As String = UCSToString6(CharUnicodeMJ)
+                    Dim CharX As String = UCSToString(CharUnicodeMJ)
                     Dim GJX As String = UnicodeToMJNumber(CharUnicodeMJ)
                     ' Kana-mark sequences show "????????" in the list in place of a looked-up
                     ' number. TB_MJNumber still gets its own lookup.
@@ -696,7 +696,7 @@ Public Class Form1
     ''' Splits "BASE_SEL" on "_" and joins the characters, so a variant renders as one glyph
     ''' sequence.
     ''' </summary>
-    Private Function UCSToString6(ByVal teUCS As String) As String
+    Private Function UCSToString(ByVal teUCS As String) As String
         Try
             Dim enc As System.Text.Encoding = System.Text.Encoding.Unicode
             Dim s As String = ""
@@ -783,9 +783,9 @@ Public Class Form1
 
     Private Function IVSToMJGJNumberSearch(ByVal strIVS As String) As String
         Try
-            Dim query = From arrayIVS In arrayMJGJ
-                        Where arrayIVS.dicIVS = strIVS
-                        Select arrayIVS
+            Dim query = From entry In arrayMJGJ
+                        Where entry.dicIVS = strIVS
+                        Select entry
             Dim MJ As String = ""
             ' With duplicate keys, the last table entry wins.
             For Each x In query
@@ -803,9 +803,9 @@ Public Class Form1
 
     Private Function UCSToMJGJNumberSearch(ByVal strUCS As String) As String
         Try
-            Dim query = From arrayUCS In arrayMJGJ
-                        Where arrayUCS.dicUCS = strUCS
-                        Select arrayUCS
+            Dim query = From entry In arrayMJGJ
+                        Where entry.dicUCS = strUCS
+                        Select entry
             Dim MJ As String = ""
             For Each x In query
                 MJ = x.dicMJ
@@ -859,7 +859,7 @@ Public Class Form1
     ''' Collects every entry whose UCS field equals the base code or whose IVS field starts with it,
     ''' sorted by dicIVS. Sets intSearchCount.
     ''' </summary>
-    Private Sub UnicodeIVSSearch5(ByVal strUnicode As String)
+    Private Sub UnicodeIVSSearch(ByVal strUnicode As String)
         Try
             ListBox2.Items.Clear()              'ListBox2   ListBox(検索文字)
 
@@ -868,10 +868,10 @@ Public Class Form1
             ' "U+52E7_" in either part. The leading "U+" and trailing "_" keep 152E7 or 52E70 from
             ' matching.
             strUnicode = "U+" & strUnicode & "_"
-            Dim query = From arrayIVS In arrayMJGJ
-                        Where arrayIVS.dicUnicode Like "*" & strUnicode & "*"
-                        Order By arrayIVS.dicIVS
-                        Select arrayIVS
+            Dim query = From entry In arrayMJGJ
+                        Where entry.dicUnicode Like "*" & strUnicode & "*"
+                        Order By entry.dicIVS
+                        Select entry
             ' Count runs the query to size the arrays. Zero hits gives empty arrays and
             ' intSearchCount 0.
             ReDim mjID(query.Count - 1)
@@ -944,7 +944,7 @@ Public Class Form1
     ''' text for the same hit. Names of "Label" plus the index let the click handlers recover the
     ''' hit as index \ 2.
     ''' </summary>
-    Private Sub IVS_LabelListCreate_5()
+    Private Sub IVS_LabelListCreate()
         Try
 
             FlowLayoutPanelA.Controls.Clear()
